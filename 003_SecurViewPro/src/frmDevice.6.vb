@@ -5,7 +5,6 @@ Imports AxUCamManagerLib
 Partial Public Class frmDevice
     Inherits System.Windows.Forms.Form
 
-    Private Declare Function OnGetCGI Lib "CGIServer.dll" (ByRef strIP As String, ByVal strPort As Integer, ByRef strID As String, ByRef strPwd As String, ByRef cstrUrl As String, ByVal nBufferSize As Integer, ByVal str As Long) As Integer
 
     Private Sub cmdBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBack.Click
         ' Stop the preview before leaving the settings panel.
