@@ -93,8 +93,8 @@ Public Class frmBackup
         hdbName = f & "\AHERA" & Format(Now, "yyyyMMddHHmmss") & ".mdb"
         hdbName1 = f & "\Event" & Format(Now, "yyyyMMddHHmmss") & ".mdb"
 
-        bdbName = Application.StartupPath & "\AHERA.mdb"
-        bdbName1 = Application.StartupPath & "\Event.mdb"
+        bdbName = DBNewPath & "\AHERA.mdb"
+        bdbName1 = DBNewPath & "\EVENT.mdb"
 
         ' A live database that is missing is skipped without a message.
         If My.Computer.FileSystem.FileExists(bdbName) = True Then
@@ -127,10 +127,10 @@ Public Class frmBackup
                 m = Mid(bName, 6, 14)
                 hdbName1 = f & "\Event" & m & ".mdb"
                 If My.Computer.FileSystem.FileExists(hdbName) = True Then
-                    My.Computer.FileSystem.DeleteFile(hdbName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                    My.Computer.FileSystem.DeleteFile(hdbName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
                 End If
                 If My.Computer.FileSystem.FileExists(hdbName1) = True Then
-                    My.Computer.FileSystem.DeleteFile(hdbName1, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                    My.Computer.FileSystem.DeleteFile(hdbName1, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
                 End If
                 ' The list is rebuilt just below anyway.
                 BackupList.Items.RemoveAt(idx)
@@ -209,8 +209,8 @@ Public Class frmBackup
                 hdbName2 = f & "\AHERA" & Format(Now, "yyyyMMddHHmmss") & ".mdb"
                 bdbName2 = f & "\Event" & Format(Now, "yyyyMMddHHmmss") & ".mdb"
 
-                hdbName1 = Application.StartupPath & "\AHERA.mdb"
-                bdbName1 = Application.StartupPath & "\Event.mdb"
+                hdbName1 = DBNewPath & "\AHERA.mdb"
+                bdbName1 = DBNewPath & "\EVENT.mdb"
 
                 ' An earlier backup made in the same second is removed first.
                 If My.Computer.FileSystem.FileExists(hdbName2) = True Then
@@ -237,13 +237,13 @@ Public Class frmBackup
 
             f = Application.StartupPath & "\Backup"
             Dim h As String
-            h = Application.StartupPath
+            h = DBNewPath
             hdbName = f & "\" & bName
             m = Mid(bName, 6, 14)
             bdbName = f & "\Event" & m & ".mdb"
 
             hdbName1 = h & "\AHERA.mdb"
-            bdbName1 = h & "\Event.mdb"
+            bdbName1 = h & "\EVENT.mdb"
 
             My.Computer.FileSystem.CopyFile(hdbName, hdbName1, True)
             ' The paired Event backup must exist, otherwise CopyFile throws after AHERA.mdb has

@@ -162,7 +162,7 @@ Partial Public Class frmDevice
     ''' </summary>
     Public Sub INS_CMD_REC(ByVal act As Integer, ByVal cameraid As String, ByVal nvrcam As Integer, ByVal deviceip As String, ByVal webport As String, ByVal Account As String, ByVal passwd As String, ByVal cameraname As String, ByVal fun As String, ByVal s1 As Integer, ByVal s2 As Integer, ByVal s3 As Integer)
         Dim t As Integer
-        Dim db2 As New AccessDB(DBNewPath & "\CYDAREN.mdb", "YOUR_DB_PASSWORD")
+        Dim db2 As New AccessDB(DBNewPath & "\AHERA.mdb", "YOUR_DB_PASSWORD")
         t = Getsqno()
 
         Dim sql As String
@@ -292,7 +292,7 @@ Partial Public Class frmDevice
         DeviceList.Width = 860
         DeviceList.Height = 600
 
-        Dim db As New AccessDB(DBNewPath & "\CYDAREN.mdb", "YOUR_DB_PASSWORD")
+        Dim db As New AccessDB(DBNewPath & "\AHERA.mdb", "YOUR_DB_PASSWORD")
         Dim sql As String
         sql = "select * from DEVICEBRAND where db_status='2' order by db_title"
         Dim ztable As DataTable = db.GetDataTable(sql)
@@ -335,7 +335,7 @@ Partial Public Class frmDevice
         ' The list is filled only after InitDeviceList has rebuilt the columns the rows depend on.
         cmdSearchCamera_Click(sender, e)
 
-        Dim xdb As New AccessDB(DBNewPath & "\CYDAREN.mdb", "YOUR_DB_PASSWORD")
+        Dim xdb As New AccessDB(DBNewPath & "\AHERA.mdb", "YOUR_DB_PASSWORD")
         Dim z As Integer
         Dim xsql As String
         xsql = "select * from EVENT_WEEKLY order by ew_sqno"

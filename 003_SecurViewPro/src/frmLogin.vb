@@ -116,7 +116,7 @@ Public Class frmLogin
             aimEvent = phyDBBKPath + "\Error_Event" + Format(Now(), "yyyyMMddHHmmss") + ".mdb"
 
             sourceAHERA = DBNewPath + "\AHERA.mdb"
-            sourceEvent = DBNewPath + "\Event.mdb"
+            sourceEvent = DBNewPath + "\EVENT.mdb"
 
             My.Computer.FileSystem.CopyFile(sourceAHERA, aimAHERA, True)
             My.Computer.FileSystem.CopyFile(sourceEvent, aimEvent, True)
@@ -126,10 +126,10 @@ Public Class frmLogin
             Dim aimFile1 As String, aimFile2 As String
 
             aimFile1 = DBNewPath + "\AHERA.mdb"
-            aimFile2 = DBNewPath + "\Event.mdb"
+            aimFile2 = DBNewPath + "\EVENT.mdb"
 
             sourceFile = Application.StartupPath + "\AHERA.mdc"
-            sourceFile2 = Application.StartupPath + "\Event.mdc"
+            sourceFile2 = Application.StartupPath + "\EVENT.mdc"
 
             If My.Computer.FileSystem.FileExists(sourceFile) Then
                 My.Computer.FileSystem.CopyFile(sourceFile, aimFile1, True)
