@@ -1,6 +1,6 @@
 -- AHERA: settings, users, devices and cameras. Built by the project into AHERA.mdc (sqlite3).
 create table systeminfo (syslan text, sysname text, sysdno integer, systxt text, nvrver text, Syscmpno text, sysno text, sysdate text, website text);
-insert into systeminfo values ('ENG', 'English', 30, '80', '0', 'nap', '1.0.0', '2010/01/01', 'http://www.example.com');
+insert into systeminfo values ('0', 'English', 30, '80', '0', 'nap', '1.0.0', '2010/01/01', 'http://www.example.com');
 
 create table kc_user (user_id text primary key, pswd text, User_Nm text, ln_udefine text);
 insert into kc_user values ('admin', 'admin', 'Administrator', '');

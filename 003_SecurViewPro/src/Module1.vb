@@ -67,20 +67,15 @@ Public Module Module1
     End Sub
 
     Public Function FindProc(ByVal name As String) As Boolean
-        For Each p As Process In Process.GetProcesses
-            If LCase(p.ProcessName) = name Then Return True
-        Next
-        Return False
+        Return Process.GetProcessesByName(name).Length > 0
     End Function
 
     ''' <summary>
     ''' Posts a notice to the recorder server's main window; False when the server does not run.
     ''' </summary>
     Public Function SendMSG(ByVal wParam As Integer, ByVal lParam As Integer) As Boolean
-        For Each p As Process In Process.GetProcesses
-            If LCase(p.ProcessName) = "nvr stream server pro" Then
-                Return PostMessage(p.MainWindowHandle, WM_NVR_NOTIFY, wParam, lParam)
-            End If
+        For Each p As Process In Process.GetProcessesByName("nvr stream server pro")
+            Return PostMessage(p.MainWindowHandle, WM_NVR_NOTIFY, wParam, lParam)
         Next
         Return False
     End Function

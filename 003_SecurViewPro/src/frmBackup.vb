@@ -227,10 +227,9 @@ Public Class frmBackup
             End If
 
             SendMSG(10, 10)
-            ' The name has no wildcard characters, so Like is an exact match on the lowercased
-            ' name. The watchdog is stopped before the live files are overwritten.
-            For Each o In Process.GetProcesses
-                If LCase(o.ProcessName) Like "watchdogpro" Then o.Kill()
+            ' The watchdog is stopped before the live files are overwritten.
+            For Each o In Process.GetProcessesByName("watchdogpro")
+                o.Kill()
             Next
 
             bName = BackupList.SelectedItems(0).SubItems(0).Text

@@ -315,9 +315,9 @@ Partial Public Class frmDevice
 
         txtModelName.Text = DeviceCamera.SelectedItems.Item(0).SubItems.Item(5).Text
         cboModel.Enabled = True
-        ' FindString matches by prefix and returns -1 when nothing matches, which leaves the model
-        ' box empty.
-        cboModel.SelectedIndex = cboModel.FindString(Trim(txtModelName.Text))
+        ' The saved name is a whole item of the list; -1 when nothing matches leaves the model box
+        ' empty.
+        cboModel.SelectedIndex = cboModel.FindStringExact(Trim(txtModelName.Text))
 
         Dim i As Integer
         Dim tmp As String

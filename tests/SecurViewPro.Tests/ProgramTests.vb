@@ -67,8 +67,6 @@ Public Class ProgramTests
 
         MainWindow().Dispose()
         f.Dispose()
-        ' Only a language other than the factory 'ENG' reads Syscmpno back at start.
-        Ahera().Execute("update systeminfo set syslan='0'")
         f = StartLogin()
         Assert.True(f.chkAutoLogin.Checked)
         ' Without a window manager nothing activates the window, so the test does.
