@@ -65,8 +65,8 @@ Public Class frmBackup
                 _Finfo = My.Computer.FileSystem.GetFileInfo(foundFile)
                 BackupList.Items.Add(_Fname)
                 BackupList.Items.Item(i).SubItems.Add(_Finfo.Length)
-                ' This column shows the last access time, not the creation time.
-                BackupList.Items.Item(i).SubItems.Add(_Finfo.LastAccessTime)
+                ' The copy was created when the backup was taken.
+                BackupList.Items.Item(i).SubItems.Add(_Finfo.CreationTime)
                 i = i + 1
             End If
         Next
@@ -90,8 +90,10 @@ Public Class frmBackup
         cmdBackup.Enabled = False
         f = Application.StartupPath & "\Backup"
         If My.Computer.FileSystem.DirectoryExists(f) = False Then My.Computer.FileSystem.CreateDirectory(f)
-        hdbName = f & "\AHERA" & Format(Now, "yyyyMMddHHmmss") & ".mdb"
-        hdbName1 = f & "\Event" & Format(Now, "yyyyMMddHHmmss") & ".mdb"
+        ' Both halves take the one stamp, read once.
+        Dim stamp As String = Format(Now, "yyyyMMddHHmmss")
+        hdbName = f & "\AHERA" & stamp & ".mdb"
+        hdbName1 = f & "\Event" & stamp & ".mdb"
 
         bdbName = DBNewPath & "\AHERA.mdb"
         bdbName1 = DBNewPath & "\EVENT.mdb"
@@ -154,7 +156,8 @@ Public Class frmBackup
         Dim tbase, tbase1 As String
         If BackupList.SelectedItems.Count > 0 Then
 
-            FolderBrowserDialog1.ShowDialog()
+            ' A cancelled dialog copies nothing, whatever folder was chosen before.
+            If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             strNewPath = FolderBrowserDialog1.SelectedPath
 
             ' An empty path or a folder that no longer exists skips the copy.
@@ -206,8 +209,9 @@ Public Class frmBackup
                 f = Application.StartupPath & "\Backup"
                 If My.Computer.FileSystem.DirectoryExists(f) = False Then My.Computer.FileSystem.CreateDirectory(f)
 
-                hdbName2 = f & "\AHERA" & Format(Now, "yyyyMMddHHmmss") & ".mdb"
-                bdbName2 = f & "\Event" & Format(Now, "yyyyMMddHHmmss") & ".mdb"
+                Dim stamp As String = Format(Now, "yyyyMMddHHmmss")
+                hdbName2 = f & "\AHERA" & stamp & ".mdb"
+                bdbName2 = f & "\Event" & stamp & ".mdb"
 
                 hdbName1 = DBNewPath & "\AHERA.mdb"
                 bdbName1 = DBNewPath & "\EVENT.mdb"
@@ -245,9 +249,11 @@ Public Class frmBackup
             bdbName1 = h & "\EVENT.mdb"
 
             My.Computer.FileSystem.CopyFile(hdbName, hdbName1, True)
-            ' The paired Event backup must exist, otherwise CopyFile throws after AHERA.mdb has
-            ' already been replaced.
-            My.Computer.FileSystem.CopyFile(bdbName, bdbName1, True)
+            ' A backup taken while the live Event file was missing has no Event half; the live
+            ' Event file is then kept.
+            If My.Computer.FileSystem.FileExists(bdbName) = True Then
+                My.Computer.FileSystem.CopyFile(bdbName, bdbName1, True)
+            End If
 
 
             ' The watchdog is restarted only after about 11 seconds, and only if it is not already

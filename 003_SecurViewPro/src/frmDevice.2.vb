@@ -157,8 +157,9 @@ Partial Public Class frmDevice
 #Region "public function"
     ''' <summary>
     ''' Queues one recording command for the recorder server as a row in CMD_REC, then notifies it
-    ''' through SendMSG. The notice is retried once. After a second failure the Cancel, Back and
-    ''' Save buttons are enabled again and a busy message is shown.
+    ''' through SendMSG. The notice is retried once. After a second failure, or an error in the
+    ''' insert or the notice, the Cancel, Back and Save buttons are enabled again and a message is
+    ''' shown.
     ''' </summary>
     Public Sub INS_CMD_REC(ByVal act As Integer, ByVal cameraid As String, ByVal nvrcam As Integer, ByVal deviceip As String, ByVal webport As String, ByVal Account As String, ByVal passwd As String, ByVal cameraname As String, ByVal fun As String, ByVal s1 As Integer, ByVal s2 As Integer, ByVal s3 As Integer)
         Dim t As Integer
@@ -189,8 +190,8 @@ Partial Public Class frmDevice
         sql = sql & "," & 0 & "" 'cr_upd_su
         sql = sql & ",'" & Replace(cameraname, "'", "''") & "','" & Replace(fun, "'", "''") & "'," & s1 & "," & s2 & "," & s3 & ")"
 
-        ' Any exception from the insert or the notice is swallowed. Nothing is reported and the
-        ' three buttons keep whatever state the caller left them in.
+        ' An exception from the insert or the notice is reported, and the three buttons are
+        ' enabled again as after a failed notice.
         Try
             ' The row is written first. SendMSG only runs after Execute returns, so a failed
             ' insert never sends a notice.
@@ -207,7 +208,10 @@ Partial Public Class frmDevice
             End If
 
         Catch e As Exception
-
+            cmdCancelDevice.Enabled = True
+            cmdBack.Enabled = True
+            cmdSaveDevice.Enabled = True
+            MsgBox(e.Message)
         End Try
     End Sub
 

@@ -346,9 +346,9 @@ Partial Public Class frmDevice
                 End If
             End If
 
-            ' Applies only when the model name matched no list entry; with nStreamMode 1 the entry
-            ' at index 2 is selected.
-            If nStreamMode = 1 AndAlso cboModel.SelectedIndex < 0 Then '本機連接7135
+            ' Applies only when the model name matched no list entry; the entry follows
+            ' nStreamMode: index 2 for 1, 1 for 2, 0 for 4 or any other mode.
+            If cboModel.SelectedIndex < 0 Then '本機連接7135
                 If nStreamMode = 1 Then
                     cboModel.SelectedIndex = 2
                 ElseIf nStreamMode = 2 Then

@@ -90,7 +90,7 @@ Partial Public Class frmDevice
                     Exit Sub
                 End If
 
-                If CLng(Trim(txtWebport.Text)) > 65535 Then
+                If Not IsNumeric(Trim(txtWebport.Text)) OrElse CLng(Trim(txtWebport.Text)) > 65535 Then
                     MsgBox(GL("sys_message2", "This is a error prot number!"))
                     txtWebport.Focus()
                     cmdSaveDevice.Enabled = True
@@ -155,6 +155,9 @@ Partial Public Class frmDevice
                     cmdSaveDevice.Enabled = True
                     Exit Sub
                 End If
+                ' The trigger option's state is kept for the power management step, because the
+                ' controls are disabled below for the length of the save.
+                Dim bTriggerIO As Boolean = RBRecordType3.Enabled
                 '
                 cmdPreview.Enabled = False
                 cmdSearchDevice.Enabled = False
@@ -353,13 +356,14 @@ Partial Public Class frmDevice
                             OnGetCGI(Trim(txtIPAddress.Text), CLng(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), "/cgi/motion/md.cgi?action=listall", 4096, StrPtr(c_cstr))
                             ' For the other models the md.cgi reply must start with "id=" to be
                             ' parsed. The lines are handled with the same rules as the motion.cgi
-                            ' reply.
+                            ' reply, but with no Try here, sensitivity lines past the third are
+                            ' skipped.
                             If Mid(c_cstr, 1, 3) = "id=" Then
                                 tmpAry = Split(c_cstr, vbCrLf)
                                 ReDim nvrcmd(UBound(tmpAry))
                                 si = 0
                                 For reci = 1 To UBound(tmpAry) - 1
-                                    If InStr(tmpAry(reci), "sensitivity") > 0 Then
+                                    If InStr(tmpAry(reci), "sensitivity") > 0 And si <= UBound(cStatus) Then
                                         cStatus(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
                                         si = si + 1
                                     End If
@@ -408,7 +412,7 @@ Partial Public Class frmDevice
                                 ReDim nvrcmd(UBound(tmpAry))
                                 si = 0
                                 For reci = 1 To UBound(tmpAry) - 1
-                                    If InStr(tmpAry(reci), "sensitivity") > 0 Then
+                                    If InStr(tmpAry(reci), "sensitivity") > 0 And si <= UBound(cStatus) Then
                                         cStatus(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
                                         si = si + 1
                                     End If
@@ -444,7 +448,7 @@ Partial Public Class frmDevice
 
 
                 '電力管理
-                If RBRecordType3.Enabled = True And RBRecord1.Checked = True Then
+                If bTriggerIO = True And RBRecord1.Checked = True Then
                     If (Not Trim(txtModelName.Text) = "TV-IP100-N" And Not Trim(txtModelName.Text) = "TV-IP100W-N" _
                         And Not Trim(txtModelName.Text) = "TV-IP400W" And Not Trim(txtModelName.Text) = "TV-IP400" _
                         And Not Trim(txtModelName.Text) = "TV-IP501P" And Not Trim(txtModelName.Text) = "TV-IP501W" _
@@ -569,7 +573,7 @@ Partial Public Class frmDevice
                     Exit Sub
                 End If
 
-                If CLng(Trim(txtWebport.Text)) > 65535 Then
+                If Not IsNumeric(Trim(txtWebport.Text)) OrElse CLng(Trim(txtWebport.Text)) > 65535 Then
                     MsgBox(GL("sys_message2", "This is a error prot number!"))
                     txtWebport.Focus()
                     cmdSaveDevice.Enabled = True
@@ -600,6 +604,7 @@ Partial Public Class frmDevice
                     MsgBox(GL("dv_msg38", "Please be sure the setting of stream type is the same as network camera streaming."))
                 End If
 
+                Dim bTriggerIO As Boolean = RBRecordType3.Enabled
                 cmdPreview.Enabled = False
                 cmdSearchDevice.Enabled = False
                 cmdDisconnect.Enabled = False
@@ -746,7 +751,7 @@ Partial Public Class frmDevice
                                 ReDim nvrcmd(UBound(tmpAry))
                                 si = 0
                                 For reci = 1 To UBound(tmpAry) - 1
-                                    If InStr(tmpAry(reci), "sensitivity") > 0 Then
+                                    If InStr(tmpAry(reci), "sensitivity") > 0 And si <= UBound(cStatus) Then
                                         cStatus(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
                                         si = si + 1
                                     End If
@@ -796,7 +801,7 @@ Partial Public Class frmDevice
                                 ReDim nvrcmd(UBound(tmpAry))
                                 si = 0
                                 For reci = 1 To UBound(tmpAry) - 1
-                                    If InStr(tmpAry(reci), "sensitivity") > 0 Then
+                                    If InStr(tmpAry(reci), "sensitivity") > 0 And si <= UBound(cStatus) Then
                                         cStatus(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
                                         si = si + 1
                                     End If
@@ -829,7 +834,7 @@ Partial Public Class frmDevice
                 AMod.Execute(SQL)
 
                 '電力管理
-                If RBRecordType3.Enabled = True And RBRecord1.Checked = True Then
+                If bTriggerIO = True And RBRecord1.Checked = True Then
                     If (Not Trim(txtModelName.Text) = "TV-IP100-N" And Not Trim(txtModelName.Text) = "TV-IP100W-N" _
                         And Not Trim(txtModelName.Text) = "TV-IP400W" And Not Trim(txtModelName.Text) = "TV-IP400" _
                         And Not Trim(txtModelName.Text) = "TV-IP501P" And Not Trim(txtModelName.Text) = "TV-IP501W" _

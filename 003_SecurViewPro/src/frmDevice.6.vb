@@ -109,8 +109,9 @@ Partial Public Class frmDevice
             strBuffer += " "
         Next
         rt = 0
-        ' A return of 0 means the request failed. The port text must convert to a number, or CLng
-        ' throws here.
+        ' A return of 0 means the request failed. An empty port falls back to 80 and is written
+        ' back, as in the previews.
+        If Trim(txtWebport.Text) = "" Then txtWebport.Text = "80"
         rt = OnGetCGI(Trim(txtIPAddress.Text), CLng(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), "/cgi/admin/param.cgi?action=alllist", 4096, StrPtr(strBuffer))
         If rt = 0 Then
             GetCameraInfo = False
@@ -129,8 +130,9 @@ Partial Public Class frmDevice
         strPosition2 = txtGeneral.IndexOf("ProdFullName")
         ' Mid counts from 1 and IndexOf from 0, so strPosition1 + 7 skips the six characters of
         ' "Brand=" plus one. The length stops two characters before "ProdFullName". Example: Brand
-        ' at index 10 and ProdFullName at 22 give start 17 and length 22 - 17 - 1 = 4.
-        strModel = Mid(txtGeneral, strPosition1 + 7, strPosition2 - (strPosition1 + 7) - 1)
+        ' at index 10 and ProdFullName at 22 give start 17 and length 22 - 17 - 1 = 4. Without
+        ' ProdFullName after Brand the model stays empty, and the probe fails below.
+        If strPosition2 > strPosition1 + 7 Then strModel = Mid(txtGeneral, strPosition1 + 7, strPosition2 - (strPosition1 + 7) - 1)
         sIndex = strBuffer.IndexOf("[Hardware]")
         If sIndex = -1 Then
             GetCameraInfo = False
@@ -427,7 +429,8 @@ Partial Public Class frmDevice
 
     Private Sub cboModel_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboModel.SelectedIndexChanged
 
-        ' Everything is enabled first. Each branch below then disables what the model lacks, and a
+        ' Everything is enabled first, but the motion area button, which only a probe that finds
+        ' motion detection enables. Each branch below then disables what the model lacks, and a
         ' checked option that becomes disabled moves to one that stays enabled.
         Me.txtModelName.Text = Me.cboModel.Text
         Me.RBStreamType.Enabled = True
@@ -441,6 +444,10 @@ Partial Public Class frmDevice
 
         Me.Add_Sch.Enabled = True
         Me.cboSchedule.Enabled = True
+        Me.RBRecordType2.Enabled = True
+        Me.RBRecordType3.Enabled = True
+        Me.RBRecordType4.Enabled = True
+        Me.cboSchedule2.Enabled = True
 
         ' These four groups set the same states as PreViewClass1 to PreViewClass4, so change them
         ' together.

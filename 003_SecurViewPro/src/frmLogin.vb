@@ -196,7 +196,7 @@ Public Class frmLogin
 
         If loginsw >= 1440 Then resolution = "resolution2"
 
-        If (loginsw < 768 Or loginsw < 1024) Then
+        If (loginsh < 768 Or loginsw < 1024) Then
             MsgBox(GL("menu_prompt2", "The best resolution is 1024 x 768, system will close now."))
             End
         End If
@@ -232,8 +232,10 @@ Public Class frmLogin
         Dim ipV4 As IPAddress
 
         For Each ipV4 In IPHostEnt.AddressList
-            HostIP = ipV4.ToString()
-            Exit For
+            If ipV4.AddressFamily = Sockets.AddressFamily.InterNetwork Then
+                HostIP = ipV4.ToString()
+                Exit For
+            End If
         Next
 
         If AutoRunSys = "AUTO ALL" OrElse AutoRunSys = "AUTO LOGIN" Then

@@ -131,7 +131,7 @@ Partial Class frmVersion
         Me.Label22.AutoSize = True
         Me.Label22.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label22.ForeColor = System.Drawing.Color.Blue
-        Me.Label22.Location = New System.Drawing.Point(84, 500)
+        Me.Label22.Location = New System.Drawing.Point(84, 336)
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(281, 16)
         Me.Label22.TabIndex = 9

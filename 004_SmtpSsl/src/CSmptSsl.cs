@@ -190,6 +190,12 @@ namespace SmtpSsl
                 sw.Write(System.DateTime.Now);
                 sw.WriteLine("");
                 sw.Close();
+                // The attachments hold their files open until they are disposed, as on success.
+                foreach (Attachment a in mms.Attachments)
+                {
+                    a.Dispose();
+                }
+                mms.Dispose();
                 return false;
             }
         }

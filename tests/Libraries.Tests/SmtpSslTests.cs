@@ -141,10 +141,14 @@ namespace Libraries.Tests
         }
 
         [Fact]
-        public void NoServerListeningReturnsFalseAndLogs()
+        public void NoServerListeningReturnsFalseLogsAndReleasesTheAttachments()
         {
-            Assert.False(Send(LocalSmtpServer.FreePort(), "Nobody there", false));
+            string attachment = Path.Combine(dir, "one.txt");
+            File.WriteAllText(attachment, "first file");
+            Assert.False(Send(LocalSmtpServer.FreePort(), "Nobody there", false, attachment));
             Assert.Contains("[Mail subject: Nobody there]", File.ReadAllText("MailSslLog.log"));
+            // Mono refuses to write a file that is still open for reading (a sharing violation).
+            File.WriteAllText(attachment, "overwritten");
         }
     }
 }

@@ -70,6 +70,45 @@ Public Class BackupTests
     End Sub
 
     <Fact>
+    Public Sub RestoreOfABackupWithoutItsEventHalfKeepsTheLiveEventDatabase()
+        Login("admin", "admin")
+        AddPair("20200101000000")
+        File.Delete(Path.Combine(BackupFolder, "Event20200101000000.mdb"))
+        Dim saved As Byte() = Live("AHERA.mdb")
+        Ahera().Execute("insert into EVENT_WEEKLY(ew_title) values(?)", "after the backup")
+        Dim liveEvent As Byte() = Live("EVENT.mdb")
+        Dim b As New frmBackup
+        b.Show()
+        b.BackupList.Items(0).Selected = True
+
+        Assert.Equal(3, Answering(Sub() b.cmdRestore.PerformClick(), DialogResult.Yes, DialogResult.No, DialogResult.OK).Count)
+        Assert.Equal(saved, Live("AHERA.mdb"))
+        Assert.Equal(liveEvent, Live("EVENT.mdb"))
+        Assert.True(b.cmdRestore.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub DownloadCopiesThePairToTheChosenFolderAndNothingWhenCancelled()
+        Login("admin", "admin")
+        AddPair("20200101000000")
+        Dim target As String = Path.Combine(Data, "download")
+        Directory.CreateDirectory(target)
+        Dim b As New frmBackup
+        b.Show()
+        b.BackupList.Items(0).Selected = True
+        b.FolderBrowserDialog1.SelectedPath = target
+
+        Assert.Equal(2, Answering(Sub() b.cmdDownload.PerformClick(), DialogResult.OK, DialogResult.OK).Count)
+        Assert.Equal({"AHERA20200101000000.mdb", "Event20200101000000.mdb"}, Directory.GetFiles(target).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n).ToArray())
+
+        For Each f As String In Directory.GetFiles(target)
+            File.Delete(f)
+        Next
+        Assert.Single(Answering(Sub() b.cmdDownload.PerformClick(), DialogResult.Cancel))
+        Assert.Empty(Directory.GetFiles(target))
+    End Sub
+
+    <Fact>
     Public Sub StartWithDBLogResetsBothDatabasesAndKeepsErrorCopies()
         StartLogin().Dispose()
         Ahera().Execute("insert into EVENT_WEEKLY(ew_title) values(?)", "before the crash")
