@@ -33,7 +33,7 @@ Public Class AccessDBTests
         AddCamera("Yard", 1, "Model A")
         AddCamera("Hall", 2, "Model B")
 
-        ' frmDevice.3's query, as it is built there.
+        ' frmDevice's camera list query, as cmdSearchCamera_Click builds it.
         Dim dt As DataTable = Ahera.GetDataTable("select * from vDeviceCamera where camerainfo.deviceid>0 " & " order by camerainfo.nvrcam")
 
         Assert.Equal(3, dt.Rows.Count)
