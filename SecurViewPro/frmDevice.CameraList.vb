@@ -394,10 +394,10 @@ Partial Public Class frmDevice
 
     Private Sub cmdRemoveDevice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemoveDevice.Click
 
-        Dim answer, tmp As String
+        Dim deviceid, cameraid As String
         Dim nID As Integer
-        Dim passwd, account, hostname, devid, ipaddr As String
-        Dim deviceport As Integer
+        Dim passwd, account, webport, cameraname, ipaddr As String
+        Dim channel As Integer
 
         If DeviceCamera.SelectedItems.Count <= 0 Then
             MsgBox(GL("dv_msg6", "Empty list can not remove any device camera information!"))
@@ -409,8 +409,8 @@ Partial Public Class frmDevice
             cmdModifyDevice.Enabled = False
             cmdNewDevice.Enabled = False
 
-            tmp = DeviceCamera.SelectedItems.Item(0).SubItems.Item(7).Text   'cameraid
-            answer = DeviceCamera.SelectedItems.Item(0).SubItems.Item(10).Text  'deviceid
+            cameraid = DeviceCamera.SelectedItems.Item(0).SubItems.Item(7).Text
+            deviceid = DeviceCamera.SelectedItems.Item(0).SubItems.Item(10).Text
             ' The row index is taken before the dialog. The row is removed only after all deletes
             ' have succeeded, so on an error it stays in the list.
             nID = DeviceCamera.SelectedItems.Item(0).Index
@@ -418,22 +418,20 @@ Partial Public Class frmDevice
             If MsgBox(GL("dv_msg2", "Do you want to remove the camera infomation?"), MsgBoxStyle.YesNo, GL("dv_msg3", "Remove camera")) = MsgBoxResult.Yes Then 'click YES
                 Try
 
-                    tmp = DeviceCamera.SelectedItems.Item(0).SubItems.Item(7).Text
+                    cameraid = DeviceCamera.SelectedItems.Item(0).SubItems.Item(7).Text
                     Dim nRecorder As Integer = 0
 
-                    ' deviceport takes the channel from column 3 and hostname takes the HTTP port
-                    ' from column 2. The channel is also used to clear EVENT_LIVE rows by
-                    ' el_ch_id.
-                    deviceport = DeviceCamera.SelectedItems.Item(0).SubItems.Item(3).Text
+                    ' The channel is also used to clear EVENT_LIVE rows by el_ch_id.
+                    channel = DeviceCamera.SelectedItems.Item(0).SubItems.Item(3).Text
                     ipaddr = DeviceCamera.SelectedItems.Item(0).SubItems.Item(1).Text
-                    hostname = DeviceCamera.SelectedItems.Item(0).SubItems.Item(2).Text
+                    webport = DeviceCamera.SelectedItems.Item(0).SubItems.Item(2).Text
                     account = DeviceCamera.SelectedItems.Item(0).SubItems.Item(8).Text
                     passwd = DeviceCamera.SelectedItems.Item(0).SubItems.Item(9).Text
-                    devid = DeviceCamera.SelectedItems.Item(0).SubItems.Item(0).Text
+                    cameraname = DeviceCamera.SelectedItems.Item(0).SubItems.Item(0).Text
 
                     'Numeric ids for the SQL statements
-                    Dim camSqlId As String = CStr(CLng(Val(tmp)))
-                    Dim devSqlId As String = CStr(CLng(Val(answer)))
+                    Dim camSqlId As String = CStr(CLng(Val(cameraid)))
+                    Dim devSqlId As String = CStr(CLng(Val(deviceid)))
 
                     Dim nvrDB0 As AccessDB
                     nvrDB0 = New AccessDB(DBNewPath & "\" & "AHERA.mdb", "<db-password>")
@@ -462,9 +460,9 @@ Partial Public Class frmDevice
                         Dim nvrDB1 As New AccessDB(DBNewPath & "\" & "EVENT.mdb", "<db-password>")
                         nvrDB1.Execute("delete from Cam_Event where el_cam_sqno=" & camSqlId)
                         nvrDB1.Execute("delete from EVENT_LIVE where el_type=1 and el_cam_sqno=" & camSqlId)
-                        nvrDB1.Execute("delete from EVENT_LIVE where el_type=1 and el_ch_id=" & deviceport)
+                        nvrDB1.Execute("delete from EVENT_LIVE where el_type=1 and el_ch_id=" & channel)
                     Else
-                        INS_CMD_REC(nRecorder, tmp, deviceport, ipaddr, hostname, account, passwd, devid, "3", 100, 100, 100)
+                        INS_CMD_REC(nRecorder, cameraid, channel, ipaddr, webport, account, passwd, cameraname, "3", 100, 100, 100)
                         MySleep(3)
                     End If
 

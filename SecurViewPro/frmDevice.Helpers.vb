@@ -12,7 +12,6 @@ Partial Public Class frmDevice
     ''' </summary>
     Private Function GetEvent_Live_Rec(ByVal ch_id As Integer) As String
         'if system no event use icon color to tell user recordtype is continuely or not
-        Dim ret As String
         Dim stype As String
         Dim sql As String
         stype = GL("rec_message1", "No Record")
@@ -33,8 +32,7 @@ Partial Public Class frmDevice
             End Select
         End If
 
-        ret = stype
-        Return ret
+        Return stype
     End Function
 
     Private Sub LoadString()
@@ -109,9 +107,8 @@ Partial Public Class frmDevice
         pwd = Trim(txtConnectPwd.Text)
 
         Add = "http://" & s & ":" & swebport & act
-        Dim ret As String
         ' The camera's reply is read but never used.
-        ret = Common.GetWebPage(Add, user, pwd, "")
+        Common.GetWebPage(Add, user, pwd, "")
 
     End Sub
     Private Sub PTZAction(ByVal act As String)
@@ -132,8 +129,7 @@ Partial Public Class frmDevice
 
         ' act is appended unencoded after "move=", so it must already be a valid query value.
         Add = "http://" & s & ":" & swebport & "/admin/ptctl.cgi?move=" & act
-        Dim ret As String
-        ret = Common.GetWebPage(Add, user, pwd, "")
+        Common.GetWebPage(Add, user, pwd, "")
 
     End Sub
 

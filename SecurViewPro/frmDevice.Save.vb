@@ -2,11 +2,10 @@ Option Strict Off
 Option Explicit On
 Partial Public Class frmDevice
     Inherits System.Windows.Forms.Form
-#Region "Upnp, Onvif"
+#Region "Save"
     Private Sub cmdSaveDevice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveDevice.Click
         Dim AMod As New AccessDB(DBNewPath & "\AHERA.mdb", "DB_PASSWORD")
 
-        Dim recCmdId As String
         Dim rs As DataTable
         Dim SQL As String
         Dim CmdRecNo As String
@@ -15,18 +14,17 @@ Partial Public Class frmDevice
         ' These three defaults are used whenever no sensitivity is read: record types other than 2
         ' and 4, or an unrecognised reply. They must stay numeric text because they go through
         ' CInt at insert time.
-        Dim cStatus() As String = {"100", "100", "100"}
+        Dim sensitivities() As String = {"100", "100", "100"}
 
         Dim Matched As Integer
         Dim tmpAry As Object
         Dim RecNo, dno As String
-        Dim cam As Integer
+        Dim channel As Integer
         Dim reci As Integer
         Dim si As Integer
-        Dim sCameraname, connect As String
-        Dim CascamCmd As String
-        Dim c_cam_startch As Integer
-        Dim nvrcmd() As Object
+        Dim sCameraname, cameraid As String
+        Dim eventSql As String
+        Dim padLength As Integer
         Dim c_cstr As String
         Dim recDevNo, recCamNo As String
         Dim recCmdIdx, recCurIdx As Integer
@@ -186,8 +184,6 @@ Partial Public Class frmDevice
                 RBRecordType3.Enabled = False
                 cboSchedule2.Enabled = False
                 '
-                recCmdId = "0"
-                CmdRecNo = "0"
                 CmdRecNo = "4"
                 If Trim(txtModelName.Text) = "TV-IP100-N" Or Trim(txtModelName.Text) = "TV-IP100W-N" _
                   Or Trim(txtModelName.Text) = "TV-IP400W" Or Trim(txtModelName.Text) = "TV-IP400" _
@@ -313,32 +309,31 @@ Partial Public Class frmDevice
                             ' c_cstr, so the padding length and the size argument must change
                             ' together.
                             c_cstr = ""
-                            c_cam_startch = 0
-                            While c_cam_startch <= 4095
+                            padLength = 0
+                            While padLength <= 4095
                                 c_cstr = c_cstr & " "
-                                c_cam_startch = c_cam_startch + 1
+                                padLength = padLength + 1
                             End While
                             Try
                                 OnGetCGI(Trim(txtIPAddress.Text), CLng(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), "/config/motion.cgi", 4096, StrPtr(c_cstr))
                                 ' Only a reply that starts with "enable=" is parsed; any other
-                                ' reply leaves cStatus at its defaults. The reply is split on
+                                ' reply leaves sensitivities at their defaults. The reply is split on
                                 ' CRLF. The first element and the last element are skipped. Each
                                 ' remaining line containing "sensitivity" gives the text after its
                                 ' first "=". For example, "sensitivity2=55" has "=" at position
                                 ' 13, so "55" is stored.
                                 If Mid(c_cstr, 1, 7) = "enable=" Then
                                     tmpAry = Split(c_cstr, vbCrLf)
-                                    ReDim nvrcmd(UBound(tmpAry))
                                     si = 0
                                     ' reci is reused as the loop counter here. The chosen channel
                                     ' lives in Matched, which this loop does not touch.
                                     For reci = 1 To UBound(tmpAry) - 1
                                         If InStr(tmpAry(reci), "sensitivity") > 0 Then
-                                            ' cStatus has room for three values only. Inside this
+                                            ' sensitivities have room for three values only. Inside this
                                             ' Try, a fourth sensitivity line throws, the Catch
                                             ' swallows it, and the three values already stored are
                                             ' kept.
-                                            cStatus(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
+                                            sensitivities(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
                                             si = si + 1
                                         End If
                                     Next
@@ -348,10 +343,10 @@ Partial Public Class frmDevice
 
                         Else
                             c_cstr = ""
-                            c_cam_startch = 0
-                            While c_cam_startch <= 4095
+                            padLength = 0
+                            While padLength <= 4095
                                 c_cstr = c_cstr & " "
-                                c_cam_startch = c_cam_startch + 1
+                                padLength = padLength + 1
                             End While
                             OnGetCGI(Trim(txtIPAddress.Text), CLng(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), "/cgi/motion/md.cgi?action=listall", 4096, StrPtr(c_cstr))
                             ' For the other models the md.cgi reply must start with "id=" to be
@@ -360,11 +355,10 @@ Partial Public Class frmDevice
                             ' skipped.
                             If Mid(c_cstr, 1, 3) = "id=" Then
                                 tmpAry = Split(c_cstr, vbCrLf)
-                                ReDim nvrcmd(UBound(tmpAry))
                                 si = 0
                                 For reci = 1 To UBound(tmpAry) - 1
-                                    If InStr(tmpAry(reci), "sensitivity") > 0 And si <= UBound(cStatus) Then
-                                        cStatus(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
+                                    If InStr(tmpAry(reci), "sensitivity") > 0 And si <= UBound(sensitivities) Then
+                                        sensitivities(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
                                         si = si + 1
                                     End If
                                 Next
@@ -379,19 +373,18 @@ Partial Public Class frmDevice
                         If Trim(txtModelName.Text) = "TV-IP522P" Or Trim(txtModelName.Text) = "TV-IP512P" Or Trim(txtModelName.Text) = "TV-IP512WN" Then
                             Try
                                 c_cstr = ""
-                                c_cam_startch = 0
-                                While c_cam_startch <= 4095
+                                padLength = 0
+                                While padLength <= 4095
                                     c_cstr = c_cstr & " "
-                                    c_cam_startch = c_cam_startch + 1
+                                    padLength = padLength + 1
                                 End While
                                 OnGetCGI(Trim(txtIPAddress.Text), CLng(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), "/config/motion.cgi", 4096, StrPtr(c_cstr))
                                 If Mid(c_cstr, 1, 7) = "enable=" Then
                                     tmpAry = Split(c_cstr, vbCrLf)
-                                    ReDim nvrcmd(UBound(tmpAry))
                                     si = 0
                                     For reci = 1 To UBound(tmpAry) - 1
                                         If InStr(tmpAry(reci), "sensitivity") > 0 Then
-                                            cStatus(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
+                                            sensitivities(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
                                             si = si + 1
                                         End If
                                     Next
@@ -401,19 +394,18 @@ Partial Public Class frmDevice
 
                         Else
                             c_cstr = ""
-                            c_cam_startch = 0
-                            While c_cam_startch <= 4095
+                            padLength = 0
+                            While padLength <= 4095
                                 c_cstr = c_cstr & " "
-                                c_cam_startch = c_cam_startch + 1
+                                padLength = padLength + 1
                             End While
                             OnGetCGI(Trim(txtIPAddress.Text), CLng(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), "/cgi/motion/md.cgi?action=listall", 4096, StrPtr(c_cstr))
                             If Mid(c_cstr, 1, 3) = "id=" Then
                                 tmpAry = Split(c_cstr, vbCrLf)
-                                ReDim nvrcmd(UBound(tmpAry))
                                 si = 0
                                 For reci = 1 To UBound(tmpAry) - 1
-                                    If InStr(tmpAry(reci), "sensitivity") > 0 And si <= UBound(cStatus) Then
-                                        cStatus(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
+                                    If InStr(tmpAry(reci), "sensitivity") > 0 And si <= UBound(sensitivities) Then
+                                        sensitivities(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
                                         si = si + 1
                                     End If
                                 Next
@@ -440,7 +432,7 @@ Partial Public Class frmDevice
 
                 ' Each parsed sensitivity must convert with CInt, or the Camerainfo insert is
                 ' never built. A value like "55" becomes 55; "100" is the untouched default.
-                SQL &= CInt(cStatus(0)) & "," & CInt(cStatus(1)) & "," & CInt(cStatus(2)) & ","
+                SQL &= CInt(sensitivities(0)) & "," & CInt(sensitivities(1)) & "," & CInt(sensitivities(2)) & ","
                 SQL &= "'" & Replace(txtModelName.Text, "'", "''") & "')"
                 AMod.Execute(SQL)
 
@@ -457,13 +449,9 @@ Partial Public Class frmDevice
                         AndAlso (Not Trim(txtModelName.Text) = "TV-IP522P" And Not Trim(txtModelName.Text) = "TV-IP512P" And Not Trim(txtModelName.Text) = "TV-IP512WN") _
                         AndAlso (Not Trim(txtModelName.Text) = "TV-IP201W" And Not Trim(txtModelName.Text) = "TV-IP201P" And Not Trim(txtModelName.Text) = "TV-IP201") Then
                         If RBRecordType3.Checked Then
-                            Dim cgicmd As Object
-                            cgicmd = "/admin/gpiotrig.cgi?enable=1&triggerout=1"
-                            CGI_SET(cgicmd)
+                            CGI_SET("/admin/gpiotrig.cgi?enable=1&triggerout=1")
                         Else
-                            Dim cgicmd As Object
-                            cgicmd = "/admin/gpiotrig.cgi?enable=0&triggerout=0"
-                            CGI_SET(cgicmd)
+                            CGI_SET("/admin/gpiotrig.cgi?enable=0&triggerout=0")
                         End If
                     End If
                 End If
@@ -494,19 +482,19 @@ Partial Public Class frmDevice
                 If Not FindProc("nvr stream server pro") Then
                     'NonNVR
                     Dim EventMod As New AccessDB(DBNewPath & "\EVENT.mdb", "DB_PASSWORD")
-                    CascamCmd = "insert into EVENT_LIVE (el_cam_sqno,el_ch_id,el_dev_title,el_type,el_smtp,el_ftp) values("
-                    CascamCmd = CascamCmd & recCamNo & "," & CStr(Matched) & ",'" & sCameraname & "',1,9,9)"
-                    EventMod.Execute(CascamCmd)
+                    eventSql = "insert into EVENT_LIVE (el_cam_sqno,el_ch_id,el_dev_title,el_type,el_smtp,el_ftp) values("
+                    eventSql = eventSql & recCamNo & "," & CStr(Matched) & ",'" & sCameraname & "',1,9,9)"
+                    EventMod.Execute(eventSql)
                     MySleep(1)
-                    CascamCmd = "insert into Cam_Event (el_cam_sqno,el_ch_id) values("
-                    CascamCmd = CascamCmd & recCamNo & "," & CStr(Matched) & ")"
-                    EventMod.Execute(CascamCmd)
+                    eventSql = "insert into Cam_Event (el_cam_sqno,el_ch_id) values("
+                    eventSql = eventSql & recCamNo & "," & CStr(Matched) & ")"
+                    EventMod.Execute(eventSql)
                     MySleep(1)
 
                 Else
                     ' The "1" passed here marks an add. The modify path passes "2" with the same
                     ' argument layout.
-                    INS_CMD_REC(recCmdIdx, recCamNo, Matched, Trim(txtIPAddress.Text), Trim(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), sCameraname, "1", CInt(cStatus(0)), CInt(cStatus(1)), CInt(cStatus(2)))
+                    INS_CMD_REC(recCmdIdx, recCamNo, Matched, Trim(txtIPAddress.Text), Trim(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), sCameraname, "1", CInt(sensitivities(0)), CInt(sensitivities(1)), CInt(sensitivities(2)))
                     MySleep(2)
                 End If
 
@@ -718,19 +706,18 @@ Partial Public Class frmDevice
                         If Trim(txtModelName.Text) = "TV-IP522P" Or Trim(txtModelName.Text) = "TV-IP512P" Or Trim(txtModelName.Text) = "TV-IP512WN" Then
                             Try
                                 c_cstr = ""
-                                c_cam_startch = 0
-                                While c_cam_startch <= 4095
+                                padLength = 0
+                                While padLength <= 4095
                                     c_cstr = c_cstr & " "
-                                    c_cam_startch = c_cam_startch + 1
+                                    padLength = padLength + 1
                                 End While
                                 OnGetCGI(Trim(txtIPAddress.Text), CLng(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), "/config/motion.cgi", 4096, StrPtr(c_cstr))
                                 If Mid(c_cstr, 1, 7) = "enable=" Then
                                     tmpAry = Split(c_cstr, vbCrLf)
-                                    ReDim nvrcmd(UBound(tmpAry))
                                     si = 0
                                     For reci = 1 To UBound(tmpAry) - 1
                                         If InStr(tmpAry(reci), "sensitivity") > 0 Then
-                                            cStatus(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
+                                            sensitivities(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
                                             si = si + 1
                                         End If
                                     Next
@@ -740,19 +727,18 @@ Partial Public Class frmDevice
 
                         Else
                             c_cstr = ""
-                            c_cam_startch = 0
-                            While c_cam_startch <= 4095
+                            padLength = 0
+                            While padLength <= 4095
                                 c_cstr = c_cstr & " "
-                                c_cam_startch = c_cam_startch + 1
+                                padLength = padLength + 1
                             End While
                             OnGetCGI(Trim(txtIPAddress.Text), CLng(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), "/cgi/motion/md.cgi?action=listall", 4096, StrPtr(c_cstr))
                             If Mid(c_cstr, 1, 3) = "id=" Then
                                 tmpAry = Split(c_cstr, vbCrLf)
-                                ReDim nvrcmd(UBound(tmpAry))
                                 si = 0
                                 For reci = 1 To UBound(tmpAry) - 1
-                                    If InStr(tmpAry(reci), "sensitivity") > 0 And si <= UBound(cStatus) Then
-                                        cStatus(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
+                                    If InStr(tmpAry(reci), "sensitivity") > 0 And si <= UBound(sensitivities) Then
+                                        sensitivities(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
                                         si = si + 1
                                     End If
                                 Next
@@ -768,19 +754,18 @@ Partial Public Class frmDevice
                         If Trim(txtModelName.Text) = "TV-IP522P" Or Trim(txtModelName.Text) = "TV-IP512P" Or Trim(txtModelName.Text) = "TV-IP512WN" Then
                             Try
                                 c_cstr = ""
-                                c_cam_startch = 0
-                                While c_cam_startch <= 4095
+                                padLength = 0
+                                While padLength <= 4095
                                     c_cstr = c_cstr & " "
-                                    c_cam_startch = c_cam_startch + 1
+                                    padLength = padLength + 1
                                 End While
                                 OnGetCGI(Trim(txtIPAddress.Text), CLng(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), "/config/motion.cgi", 4096, StrPtr(c_cstr))
                                 If Mid(c_cstr, 1, 7) = "enable=" Then
                                     tmpAry = Split(c_cstr, vbCrLf)
-                                    ReDim nvrcmd(UBound(tmpAry))
                                     si = 0
                                     For reci = 1 To UBound(tmpAry) - 1
                                         If InStr(tmpAry(reci), "sensitivity") > 0 Then
-                                            cStatus(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
+                                            sensitivities(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
                                             si = si + 1
                                         End If
                                     Next
@@ -790,19 +775,18 @@ Partial Public Class frmDevice
 
                         Else
                             c_cstr = ""
-                            c_cam_startch = 0
-                            While c_cam_startch <= 4095
+                            padLength = 0
+                            While padLength <= 4095
                                 c_cstr = c_cstr & " "
-                                c_cam_startch = c_cam_startch + 1
+                                padLength = padLength + 1
                             End While
                             OnGetCGI(Trim(txtIPAddress.Text), CLng(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), "/cgi/motion/md.cgi?action=listall", 4096, StrPtr(c_cstr))
                             If Mid(c_cstr, 1, 3) = "id=" Then
                                 tmpAry = Split(c_cstr, vbCrLf)
-                                ReDim nvrcmd(UBound(tmpAry))
                                 si = 0
                                 For reci = 1 To UBound(tmpAry) - 1
-                                    If InStr(tmpAry(reci), "sensitivity") > 0 And si <= UBound(cStatus) Then
-                                        cStatus(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
+                                    If InStr(tmpAry(reci), "sensitivity") > 0 And si <= UBound(sensitivities) Then
+                                        sensitivities(si) = Mid(tmpAry(reci), InStr(tmpAry(reci), "=") + 1)
                                         si = si + 1
                                     End If
                                 Next
@@ -825,9 +809,9 @@ Partial Public Class frmDevice
                 End If
 
                 SQL = SQL & ",rec_type=" & recCurIdx
-                SQL &= ",sensitivity1=" & CInt(cStatus(0))
-                SQL &= ",sensitivity2=" & CInt(cStatus(1))
-                SQL &= ",sensitivity3=" & CInt(cStatus(2))
+                SQL &= ",sensitivity1=" & CInt(sensitivities(0))
+                SQL &= ",sensitivity2=" & CInt(sensitivities(1))
+                SQL &= ",sensitivity3=" & CInt(sensitivities(2))
                 SQL &= ",remark='" & Replace(txtModelName.Text, "'", "''") & "'"
                 '
                 SQL = SQL & " where cameraid=" & txtCameraID.Text
@@ -843,43 +827,39 @@ Partial Public Class frmDevice
                         AndAlso (Not Trim(txtModelName.Text) = "TV-IP522P" And Not Trim(txtModelName.Text) = "TV-IP512P" And Not Trim(txtModelName.Text) = "TV-IP512WN") _
                         AndAlso (Not Trim(txtModelName.Text) = "TV-IP201W" And Not Trim(txtModelName.Text) = "TV-IP201P" And Not Trim(txtModelName.Text) = "TV-IP201") Then
                         If RBRecordType3.Checked Then
-                            Dim cgicmd As Object
-                            cgicmd = "/admin/gpiotrig.cgi?enable=1&triggerout=1"
-                            CGI_SET(cgicmd)
+                            CGI_SET("/admin/gpiotrig.cgi?enable=1&triggerout=1")
                         Else
-                            Dim cgicmd As Object
-                            cgicmd = "/admin/gpiotrig.cgi?enable=0&triggerout=0"
-                            CGI_SET(cgicmd)
+                            CGI_SET("/admin/gpiotrig.cgi?enable=0&triggerout=0")
                         End If
                     End If
                 End If
 
 
-                connect = txtCameraID.Text
+                cameraid = txtCameraID.Text
                 ' On modify the channel is read from the selected list row and never reassigned. A
                 ' changed camera keeps its original channel.
-                cam = CInt(DeviceCamera.SelectedItems(0).SubItems(3).Text)
+                channel = CInt(DeviceCamera.SelectedItems(0).SubItems(3).Text)
                 ' Every DEV_EW_REL row for this camera is deleted first. At most one row is then
                 ' re-added for type 4 or 5, so a camera never keeps a stale schedule link after a
                 ' change of type.
                 If (recCurIdx = 4) Or (recCurIdx = 5) Then
-                    SQL = "delete from DEV_EW_REL where der_cam_sqno=" & connect
+                    SQL = "delete from DEV_EW_REL where der_cam_sqno=" & cameraid
                     AMod.Execute(SQL)
                     If recCurIdx = 4 Then
                         '*******本機排程儲存
                         RecNo = sch_sqno(cboSchedule.SelectedIndex)
-                        SQL = "insert into DEV_EW_REL (der_cam_sqno,der_ch_id,der_ew_sqno) values (" & connect & "," & cam & "," & RecNo & ")"
+                        SQL = "insert into DEV_EW_REL (der_cam_sqno,der_ch_id,der_ew_sqno) values (" & cameraid & "," & channel & "," & RecNo & ")"
                         AMod.Execute(SQL)
 
                     End If
                     If recCurIdx = 5 Then
                         '*******遠端排程儲存
                         dno = sch_sqno(cboSchedule2.SelectedIndex)
-                        SQL = "insert into DEV_EW_REL (der_cam_sqno,der_ch_id,der_ew_sqno) values (" & connect & "," & cam & "," & dno & ")"
+                        SQL = "insert into DEV_EW_REL (der_cam_sqno,der_ch_id,der_ew_sqno) values (" & cameraid & "," & channel & "," & dno & ")"
                         AMod.Execute(SQL)
                     End If
                 Else
-                    SQL = "delete from DEV_EW_REL where der_cam_sqno=" & connect
+                    SQL = "delete from DEV_EW_REL where der_cam_sqno=" & cameraid
                     AMod.Execute(SQL)
                 End If
                 '
@@ -888,12 +868,12 @@ Partial Public Class frmDevice
                     Dim EventMod As New AccessDB(DBNewPath & "\EVENT.mdb", "DB_PASSWORD")
                     ' Only the title in EVENT_LIVE follows a modify. The channel and Cam_Event
                     ' rows written at creation stay as they were.
-                    CascamCmd = "update EVENT_LIVE set el_dev_title ='" & sCameraname & "'  "
-                    CascamCmd = CascamCmd & " where el_cam_sqno = " & connect
-                    EventMod.Execute(CascamCmd)
+                    eventSql = "update EVENT_LIVE set el_dev_title ='" & sCameraname & "'  "
+                    eventSql = eventSql & " where el_cam_sqno = " & cameraid
+                    EventMod.Execute(eventSql)
                     MySleep(2)
                 Else
-                    INS_CMD_REC(recCurIdx, connect, cam, Trim(txtIPAddress.Text), Trim(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), sCameraname, "2", CInt(cStatus(0)), CInt(cStatus(1)), CInt(cStatus(2)))
+                    INS_CMD_REC(recCurIdx, cameraid, channel, Trim(txtIPAddress.Text), Trim(txtWebport.Text), Trim(txtConnectAct.Text), Trim(txtConnectPwd.Text), sCameraname, "2", CInt(sensitivities(0)), CInt(sensitivities(1)), CInt(sensitivities(2)))
                     MySleep(2)
                 End If
                 If RBRecord1.Checked AndAlso RecordPath = "" Then
