@@ -84,26 +84,26 @@ Public Class frmBackup
     End Sub
 
     Private Sub cmdBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBackup.Click
-        Dim hdbName, hdbName1 As String
-        Dim bdbName, bdbName1 As String
+        Dim backupAhera, backupEvent As String
+        Dim liveAhera, liveEvent As String
         Dim f As String
         cmdBackup.Enabled = False
         f = Application.StartupPath & "\Backup"
         If My.Computer.FileSystem.DirectoryExists(f) = False Then My.Computer.FileSystem.CreateDirectory(f)
         ' Both halves take the one stamp, read once.
         Dim stamp As String = Format(Now, "yyyyMMddHHmmss")
-        hdbName = f & "\AHERA" & stamp & ".mdb"
-        hdbName1 = f & "\Event" & stamp & ".mdb"
+        backupAhera = f & "\AHERA" & stamp & ".mdb"
+        backupEvent = f & "\Event" & stamp & ".mdb"
 
-        bdbName = DBNewPath & "\AHERA.mdb"
-        bdbName1 = DBNewPath & "\EVENT.mdb"
+        liveAhera = DBNewPath & "\AHERA.mdb"
+        liveEvent = DBNewPath & "\EVENT.mdb"
 
         ' A live database that is missing is skipped without a message.
-        If My.Computer.FileSystem.FileExists(bdbName) = True Then
-            My.Computer.FileSystem.CopyFile(bdbName, hdbName, True)
+        If My.Computer.FileSystem.FileExists(liveAhera) = True Then
+            My.Computer.FileSystem.CopyFile(liveAhera, backupAhera, True)
         End If
-        If My.Computer.FileSystem.FileExists(bdbName1) = True Then
-            My.Computer.FileSystem.CopyFile(bdbName1, hdbName1, True)
+        If My.Computer.FileSystem.FileExists(liveEvent) = True Then
+            My.Computer.FileSystem.CopyFile(liveEvent, backupEvent, True)
         End If
         MsgBox(GL("bk_message1", "Database backup finish!"))
         Call LoadBackupList()
@@ -113,26 +113,26 @@ Public Class frmBackup
  
     Private Sub cmdDelBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelBackup.Click
         Dim bName As String
-        Dim hdbName As String
+        Dim backupAhera As String
         Dim idx As Integer
         Dim f As String
         Dim m As String
-        Dim hdbName1 As String
+        Dim backupEvent As String
         If BackupList.SelectedItems.Count > 0 Then
             bName = BackupList.SelectedItems(0).SubItems(0).Text
             idx = BackupList.SelectedItems(0).Index
             If MsgBox(GL("bk_message2", "Do you want to remove the backup database?"), MsgBoxStyle.YesNo, GL("bk_message3", "Remove database backup file")) = MsgBoxResult.Yes Then
                 f = Application.StartupPath & "\Backup"
-                hdbName = f & "\" & bName
+                backupAhera = f & "\" & bName
                 ' Mid is 1-based and "AHERA" is 5 characters, so characters 6 to 19 are the
                 ' 14-digit stamp used to find the paired Event file.
                 m = Mid(bName, 6, 14)
-                hdbName1 = f & "\Event" & m & ".mdb"
-                If My.Computer.FileSystem.FileExists(hdbName) = True Then
-                    My.Computer.FileSystem.DeleteFile(hdbName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
+                backupEvent = f & "\Event" & m & ".mdb"
+                If My.Computer.FileSystem.FileExists(backupAhera) = True Then
+                    My.Computer.FileSystem.DeleteFile(backupAhera, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
                 End If
-                If My.Computer.FileSystem.FileExists(hdbName1) = True Then
-                    My.Computer.FileSystem.DeleteFile(hdbName1, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
+                If My.Computer.FileSystem.FileExists(backupEvent) = True Then
+                    My.Computer.FileSystem.DeleteFile(backupEvent, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
                 End If
                 ' The list is rebuilt just below anyway.
                 BackupList.Items.RemoveAt(idx)
@@ -147,13 +147,13 @@ Public Class frmBackup
 
     Private Sub cmdDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDownload.Click
         Dim bName As String
-        Dim hdbName, tName As String
+        Dim backupAhera, copyAhera As String
 
         Dim strNewPath As String
 
         Dim f As String
         Dim m As String
-        Dim tbase, tbase1 As String
+        Dim backupEvent, copyEvent As String
         If BackupList.SelectedItems.Count > 0 Then
 
             ' A cancelled dialog copies nothing, whatever folder was chosen before.
@@ -166,18 +166,18 @@ Public Class frmBackup
                 bName = BackupList.SelectedItems(0).SubItems(0).Text
 
                 f = Application.StartupPath & "\Backup"
-                hdbName = f & "\" & bName
+                backupAhera = f & "\" & bName
                 m = Mid(bName, 6, 14)
-                tbase = f & "\Event" & m & ".mdb"
+                backupEvent = f & "\Event" & m & ".mdb"
 
-                tName = strNewPath & "\" & bName
-                tbase1 = strNewPath & "\Event" & m & ".mdb"
+                copyAhera = strNewPath & "\" & bName
+                copyEvent = strNewPath & "\Event" & m & ".mdb"
 
-                If My.Computer.FileSystem.FileExists(hdbName) = True Then
-                    My.Computer.FileSystem.CopyFile(hdbName, tName, True)
+                If My.Computer.FileSystem.FileExists(backupAhera) = True Then
+                    My.Computer.FileSystem.CopyFile(backupAhera, copyAhera, True)
                 End If
-                If My.Computer.FileSystem.FileExists(tbase) = True Then
-                    My.Computer.FileSystem.CopyFile(tbase, tbase1, True)
+                If My.Computer.FileSystem.FileExists(backupEvent) = True Then
+                    My.Computer.FileSystem.CopyFile(backupEvent, copyEvent, True)
                 End If
                 MsgBox(GL("bk_message11", "Database download completed."))
             End If
@@ -189,11 +189,11 @@ Public Class frmBackup
     Private Sub cmdRestore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRestore.Click
         Dim o As Process
         Dim bName As String
-        Dim hdbName, bdbName As String
+        Dim backupAhera, backupEvent As String
         Dim f As String
         Dim m As String
-        Dim hdbName1 As String
-        Dim bdbName1 As String
+        Dim liveAhera As String
+        Dim liveEvent As String
         cmdRestore.Enabled = False
         ' Both message boxes below follow, and cmdRestore is turned on again on every path that
         ' returns normally.
@@ -205,29 +205,29 @@ Public Class frmBackup
             End If
 
             If MsgBox(GL("bk_message6", "Do you want to backup database before restore?"), MsgBoxStyle.YesNo, GL("bk_title", "Backup Database")) = MsgBoxResult.Yes Then
-                Dim hdbName2, bdbName2 As String
+                Dim savedAhera, savedEvent As String
                 f = Application.StartupPath & "\Backup"
                 If My.Computer.FileSystem.DirectoryExists(f) = False Then My.Computer.FileSystem.CreateDirectory(f)
 
                 Dim stamp As String = Format(Now, "yyyyMMddHHmmss")
-                hdbName2 = f & "\AHERA" & stamp & ".mdb"
-                bdbName2 = f & "\Event" & stamp & ".mdb"
+                savedAhera = f & "\AHERA" & stamp & ".mdb"
+                savedEvent = f & "\Event" & stamp & ".mdb"
 
-                hdbName1 = DBNewPath & "\AHERA.mdb"
-                bdbName1 = DBNewPath & "\EVENT.mdb"
+                liveAhera = DBNewPath & "\AHERA.mdb"
+                liveEvent = DBNewPath & "\EVENT.mdb"
 
                 ' An earlier backup made in the same second is removed first.
-                If My.Computer.FileSystem.FileExists(hdbName2) = True Then
-                    My.Computer.FileSystem.DeleteFile(hdbName2, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                If My.Computer.FileSystem.FileExists(savedAhera) = True Then
+                    My.Computer.FileSystem.DeleteFile(savedAhera, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
                 End If
-                If My.Computer.FileSystem.FileExists(bdbName2) = True Then
-                    My.Computer.FileSystem.DeleteFile(bdbName2, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                If My.Computer.FileSystem.FileExists(savedEvent) = True Then
+                    My.Computer.FileSystem.DeleteFile(savedEvent, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
                 End If
 
                 ' Unlike cmdBackup, these copies are not guarded, so both live files must exist or
                 ' CopyFile throws.
-                My.Computer.FileSystem.CopyFile(hdbName1, hdbName2, True)
-                My.Computer.FileSystem.CopyFile(bdbName1, bdbName2, True)
+                My.Computer.FileSystem.CopyFile(liveAhera, savedAhera, True)
+                My.Computer.FileSystem.CopyFile(liveEvent, savedEvent, True)
             End If
 
             SendMSG(10, 10)
@@ -239,20 +239,18 @@ Public Class frmBackup
             bName = BackupList.SelectedItems(0).SubItems(0).Text
 
             f = Application.StartupPath & "\Backup"
-            Dim h As String
-            h = DBNewPath
-            hdbName = f & "\" & bName
+            backupAhera = f & "\" & bName
             m = Mid(bName, 6, 14)
-            bdbName = f & "\Event" & m & ".mdb"
+            backupEvent = f & "\Event" & m & ".mdb"
 
-            hdbName1 = h & "\AHERA.mdb"
-            bdbName1 = h & "\EVENT.mdb"
+            liveAhera = DBNewPath & "\AHERA.mdb"
+            liveEvent = DBNewPath & "\EVENT.mdb"
 
-            My.Computer.FileSystem.CopyFile(hdbName, hdbName1, True)
+            My.Computer.FileSystem.CopyFile(backupAhera, liveAhera, True)
             ' A backup taken while the live Event file was missing has no Event half; the live
             ' Event file is then kept.
-            If My.Computer.FileSystem.FileExists(bdbName) = True Then
-                My.Computer.FileSystem.CopyFile(bdbName, bdbName1, True)
+            If My.Computer.FileSystem.FileExists(backupEvent) = True Then
+                My.Computer.FileSystem.CopyFile(backupEvent, liveEvent, True)
             End If
 
 

@@ -145,7 +145,7 @@ Public Class frmLogin
         End If
 
         Dim db As New AccessDB(DBNewPath + "\AHERA.mdb", "<db-password>")
-        Dim dt As DataTable, str, defautLang As String, flno As Integer
+        Dim dt As DataTable, str, langFile As String, flno As Integer
         str = "select * from systeminfo "
         dt = db.GetDataTable(str)
 
@@ -179,10 +179,10 @@ Public Class frmLogin
             AutoRunSys = ""
         End If
 
-        defautLang = Application.StartupPath + "\wds.lng"
+        langFile = Application.StartupPath + "\wds.lng"
 
         Try
-            myDS.ReadXml(defautLang, XmlReadMode.InferSchema)
+            myDS.ReadXml(langFile, XmlReadMode.InferSchema)
         Catch ex As Exception
             MsgBox("Load language definition file error:" + ex.Message)
         End Try
@@ -345,7 +345,7 @@ Public Class frmLogin
     Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel.Click
         If MsgBox(login_prompt2, MsgBoxStyle.YesNo, login_prompt3) = MsgBoxResult.Yes Then
             If LoginID <> "" Then SaveSystemLog("Close")
-            Dim retVal As Integer
+            Dim retVal As Boolean
             If FindProc("nvr stream server pro") = True Then
                 retVal = SendMSG(10, 10)
                 If retVal = False Then

@@ -31,41 +31,40 @@ Public Class frmMapView
         ' camera row is found.
         LoadString()
 
-        Dim tmpAdoN As AccessDB = New AccessDB(DBNewPath & "\AHERA.mdb", "DB_PASSWORD_PLACEHOLDER")
-        Dim dataReader As DataTable
+        Dim db As AccessDB = New AccessDB(DBNewPath & "\AHERA.mdb", "DB_PASSWORD_PLACEHOLDER")
+        Dim dt As DataTable
         ' Val keeps only the leading number, so "12abc" gives 12 and a non-numeric ShowCameraID
         ' gives 0. Only Rows(0) is read, so when several rows match, the nvrcam ordering decides
         ' which one is used.
-        dataReader = tmpAdoN.GetDataTable("select * from vDeviceCamera where cameraid=" & CLng(Val(ShowCameraID)) & " order by camerainfo.nvrcam")
+        dt = db.GetDataTable("select * from vDeviceCamera where cameraid=" & CLng(Val(ShowCameraID)) & " order by camerainfo.nvrcam")
         ' With no matching row, nothing else happens: no message, and the label and viewers keep
         ' their designer defaults.
-        If dataReader.Rows.Count > 0 Then
-            labCamera.Text = GL("camera_name", "Camera Name") & ":" & dataReader.Rows(0).Item("cameraname")
+        If dt.Rows.Count > 0 Then
+            labCamera.Text = GL("camera_name", "Camera Name") & ":" & dt.Rows(0).Item("cameraname")
             ' This runs outside every Try block, so a failed conversion here propagates out of
             ' Load. The Tcpport value is only used as text to choose the viewer.
-            Dim webvalue As String = dataReader.Rows(0).Item("Tcpport")
+            Dim connectMode As String = dt.Rows(0).Item("Tcpport")
             ' "1" and any unmatched value (the final Else) both set up AxUltraCamX1 in the same
             ' way.
-            If webvalue = "1" Then                                                'ActiveX程式
+            If connectMode = "1" Then                                                'ActiveX程式
                 Try
                     ' Kept hidden until PlayWindow returns. After an exception it stays hidden.
                     AxUltraCamX1.Visible = False
                     ' Account and password are joined as "account:passwd" before b64encs.
-                    Dim accountVar As String = dataReader.Rows(0).Item("account") & ":" & dataReader.Rows(0).Item("passwd")
+                    Dim accountVar As String = dt.Rows(0).Item("account") & ":" & dt.Rows(0).Item("passwd")
                     accountVar = b64encs(accountVar)
                     AxUltraCamX1.Top = 24
                     AxUltraCamX1.Left = 1
                     AxUltraCamX1.Width = 320
                     AxUltraCamX1.Height = 240
-                    AxUltraCamX1.RemoteHost = dataReader.Rows(0).Item("deviceip")
-                    AxUltraCamX1.RemotePort = dataReader.Rows(0).Item("webport")
+                    AxUltraCamX1.RemoteHost = dt.Rows(0).Item("deviceip")
+                    AxUltraCamX1.RemotePort = dt.Rows(0).Item("webport")
                     AxUltraCamX1.AccountCode = accountVar
                     AxUltraCamX1.SetAutoScale(1)
-                    ' 8 * 32 \ 8 uses integer division and evaluates to 32.
-                    AxUltraCamX1.SetUnavailableMsg(80, RGB(0, 0, 0), RGB(255, 204, 0), 8 * 32 \ 8, GL("live_unavailablemsg", "Connecting..."))
+                    AxUltraCamX1.SetUnavailableMsg(80, RGB(0, 0, 0), RGB(255, 204, 0), 32, GL("live_unavailablemsg", "Connecting..."))
                     ' Only formats 0, 1 and 2 are passed through. Every other value plays as
                     ' format 0.
-                    Select Case dataReader.Rows(0).Item("cam_format")
+                    Select Case dt.Rows(0).Item("cam_format")
                         Case 0
                             AxUltraCamX1.PlayWindow(0, 320, 240) '320, 240
                         Case 1
@@ -80,15 +79,15 @@ Public Class frmMapView
                     ' The form stays open after this message, showing only the camera label.
                     MsgBox(GL("dv_msg14", "Setting is worong or network fail, can not connect to the IP Camera!") & ex.Message)
                 End Try
-            ElseIf webvalue = "2" Or webvalue = "5" Or webvalue = "6" Or webvalue = "8" Then               '2, 5, 6, 8  
+            ElseIf connectMode = "2" Or connectMode = "5" Or connectMode = "6" Or connectMode = "8" Then               '2, 5, 6, 8  
                 Try
                     dd1.Visible = False
                     dd1.Left = 1
                     dd1.Top = 24
-                    dd1.RemoteHost = dataReader.Rows(0).Item("deviceip")
-                    dd1.RemotePort = dataReader.Rows(0).Item("webport")
-                    dd1.Username = dataReader.Rows(0).Item("account")
-                    dd1.Password = dataReader.Rows(0).Item("passwd")
+                    dd1.RemoteHost = dt.Rows(0).Item("deviceip")
+                    dd1.RemotePort = dt.Rows(0).Item("webport")
+                    dd1.Username = dt.Rows(0).Item("account")
+                    dd1.Password = dt.Rows(0).Item("passwd")
                     dd1.Width = 320
                     dd1.Height = 240
                     dd1.ProxyEnabled = 0
@@ -105,15 +104,15 @@ Public Class frmMapView
                 Catch ex As Exception
                     MsgBox(GL("dv_msg14", "Setting is worong or network fail, can not connect to the IP Camera!") & ex.Message)
                 End Try
-            ElseIf webvalue = "4" Then                                  '4
+            ElseIf connectMode = "4" Then                                  '4
                 Try
                     dd2.Visible = False
                     dd2.Left = 1
                     dd2.Top = 24
-                    dd2.RemoteHost = dataReader.Rows(0).Item("deviceip")
-                    dd2.RemotePort = dataReader.Rows(0).Item("webport")
-                    dd2.Username = dataReader.Rows(0).Item("account")
-                    dd2.Password = dataReader.Rows(0).Item("passwd")
+                    dd2.RemoteHost = dt.Rows(0).Item("deviceip")
+                    dd2.RemotePort = dt.Rows(0).Item("webport")
+                    dd2.Username = dt.Rows(0).Item("account")
+                    dd2.Password = dt.Rows(0).Item("passwd")
                     dd2.Width = 320
                     dd2.Height = 240
                     dd2.ProxyEnabled = 0
@@ -125,15 +124,15 @@ Public Class frmMapView
                 Catch ex As Exception
                     MsgBox(GL("dv_msg14", "Setting is worong or network fail, can not connect to the IP Camera!") & ex.Message)
                 End Try
-            ElseIf webvalue = "7" Then                                 '7
+            ElseIf connectMode = "7" Then                                 '7
                 Try
                     dd3.Visible = False
                     dd3.Left = 1
                     dd3.Top = 24
-                    dd3.RemoteHost = dataReader.Rows(0).Item("deviceip")
-                    dd3.RemotePort = dataReader.Rows(0).Item("webport")
-                    dd3.Username = dataReader.Rows(0).Item("account")
-                    dd3.Password = dataReader.Rows(0).Item("passwd")
+                    dd3.RemoteHost = dt.Rows(0).Item("deviceip")
+                    dd3.RemotePort = dt.Rows(0).Item("webport")
+                    dd3.Username = dt.Rows(0).Item("account")
+                    dd3.Password = dt.Rows(0).Item("passwd")
                     dd3.Width = 320
                     dd3.Height = 240
                     dd3.ProxyEnabled = 0
@@ -146,15 +145,15 @@ Public Class frmMapView
                     MsgBox(GL("dv_msg14", "Setting is worong or network fail, can not connect to the IP Camera!") & ex.Message)
                 End Try
 
-            ElseIf webvalue = "3" Then                                  '3
+            ElseIf connectMode = "3" Then                                  '3
                 Try
                     dd4.Visible = False
                     dd4.Left = 1
                     dd4.Top = 24
-                    dd4.RemoteHost = dataReader.Rows(0).Item("deviceip")
-                    dd4.RemotePort = dataReader.Rows(0).Item("webport")
-                    dd4.Username = dataReader.Rows(0).Item("account")
-                    dd4.Password = dataReader.Rows(0).Item("passwd")
+                    dd4.RemoteHost = dt.Rows(0).Item("deviceip")
+                    dd4.RemotePort = dt.Rows(0).Item("webport")
+                    dd4.Username = dt.Rows(0).Item("account")
+                    dd4.Password = dt.Rows(0).Item("passwd")
                     dd4.Width = 320
                     dd4.Height = 240
                     dd4.ProxyEnabled = 0
@@ -169,18 +168,18 @@ Public Class frmMapView
             Else
                 Try
                     AxUltraCamX1.Visible = False
-                    Dim accountVar As String = dataReader.Rows(0).Item("account") & ":" & dataReader.Rows(0).Item("passwd")
+                    Dim accountVar As String = dt.Rows(0).Item("account") & ":" & dt.Rows(0).Item("passwd")
                     accountVar = b64encs(accountVar)
                     AxUltraCamX1.Top = 24
                     AxUltraCamX1.Left = 1
                     AxUltraCamX1.Width = 320
                     AxUltraCamX1.Height = 240
-                    AxUltraCamX1.RemoteHost = dataReader.Rows(0).Item("deviceip")
-                    AxUltraCamX1.RemotePort = dataReader.Rows(0).Item("webport")
+                    AxUltraCamX1.RemoteHost = dt.Rows(0).Item("deviceip")
+                    AxUltraCamX1.RemotePort = dt.Rows(0).Item("webport")
                     AxUltraCamX1.AccountCode = accountVar
                     AxUltraCamX1.SetAutoScale(1)
-                    AxUltraCamX1.SetUnavailableMsg(80, RGB(0, 0, 0), RGB(255, 204, 0), 8 * 32 \ 8, GL("live_unavailablemsg", "Connecting..."))
-                    Select Case dataReader.Rows(0).Item("cam_format")
+                    AxUltraCamX1.SetUnavailableMsg(80, RGB(0, 0, 0), RGB(255, 204, 0), 32, GL("live_unavailablemsg", "Connecting..."))
+                    Select Case dt.Rows(0).Item("cam_format")
                         Case 0
                             AxUltraCamX1.PlayWindow(0, 320, 240) '320, 240
                         Case 1

@@ -31,7 +31,6 @@ Public Class frmVersion
 
         Fn = 0
 
-        VerFile = ""
         VerFile = Application.StartupPath & "\version_data"
         ' When this file is present, its values replace those read from systeminfo.
         If My.Computer.FileSystem.FileExists(VerFile) Then
