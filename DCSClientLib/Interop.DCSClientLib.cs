@@ -133,8 +133,8 @@ namespace DCSClientLib {
 
         private void Init() {
             System.Runtime.InteropServices.ComTypes.IConnectionPoint pConnectionPoint = null;
-            System.Guid tmp;
-            tmp = new System.Guid(new byte[] {
+            System.Guid iid;
+            iid = new System.Guid(new byte[] {
                         25,
                         198,
                         119,
@@ -151,9 +151,8 @@ namespace DCSClientLib {
                         180,
                         55,
                         135});
-            System.Guid tmp_0 = tmp;
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref tmp_0, out pConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(pConnectionPoint));
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref iid, out pConnectionPoint);
+            this.m_ConnectionPoint = pConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 

@@ -51,18 +51,17 @@ namespace SmtpSsl
             // parse address
             int iAddrCnt = Convert.ToInt32(strRecvAddr.Substring(0, 1));  // "1;xxx;"
             int idx = -1;
-            int cond = 1;
+            int lastSemicolon = 1;
 
             for (int i = 0; i < iAddrCnt; i++)
             {
                 // Each address runs from just after one ';' to the next, so every address,
                 // including the last, must end with ';'. A missing terminator makes IndexOf return
                 // -1 and Substring throw.
-                idx = strRecvAddr.IndexOf(";", cond + 1);
-                strAddr.Add(strRecvAddr.Substring(cond + 1, idx - cond - 1));
-                // cond always holds the position of the ';' that closed the previous address,
-                // starting at 1 for the separator after the count digit.
-                cond = idx;
+                idx = strRecvAddr.IndexOf(";", lastSemicolon + 1);
+                strAddr.Add(strRecvAddr.Substring(lastSemicolon + 1, idx - lastSemicolon - 1));
+                // The first one is the separator after the count digit, at 1.
+                lastSemicolon = idx;
             }
 
             //建立MailMessage物件  
