@@ -22,9 +22,9 @@ Partial Public Class frmDevice
         'Open Access database
         Dim nvrDB As New AccessDB(DBNewPath & "\" & "AHERA.mdb", "<db-password>")
         Dim sqlStr As String
-        Dim nvrDS As DataTable
+        Dim cameras As DataTable
         Dim i As Integer
-        Dim tmp As String
+        Dim recStatus As String
 
         ' Only rows with deviceid above 0 are listed, ordered by channel (nvrcam), so the list
         ' runs in channel order.
@@ -32,7 +32,7 @@ Partial Public Class frmDevice
 
         sqlStr = sqlStr & " order by camerainfo.nvrcam"
 
-        nvrDS = nvrDB.GetDataTable(sqlStr)
+        cameras = nvrDB.GetDataTable(sqlStr)
 
 
         'Add ListView Header
@@ -63,31 +63,31 @@ Partial Public Class frmDevice
         DeviceCamera.Columns.Add(GL("stream_type", "Stream Type"), 90, HorizontalAlignment.Center)
 
         'Add ListView Item
-        For i = 0 To nvrDS.Rows.Count - 1
+        For i = 0 To cameras.Rows.Count - 1
 
             With DeviceCamera
-                .Items.Add(nvrDS.Rows(i)("DeviceName"))
-                .Items.Item(i).SubItems.Add(nvrDS.Rows(i)("Deviceip"))
-                .Items.Item(i).SubItems.Add(nvrDS.Rows(i)("Webport"))
-                .Items.Item(i).SubItems.Add(nvrDS.Rows(i)("camerainfo.nvrcam"))
-                .Items.Item(i).SubItems.Add(nvrDS.Rows(i)("db_title"))
-                .Items.Item(i).SubItems.Add(nvrDS.Rows(i)("camerainfo.remark"))
+                .Items.Add(cameras.Rows(i)("DeviceName"))
+                .Items.Item(i).SubItems.Add(cameras.Rows(i)("Deviceip"))
+                .Items.Item(i).SubItems.Add(cameras.Rows(i)("Webport"))
+                .Items.Item(i).SubItems.Add(cameras.Rows(i)("camerainfo.nvrcam"))
+                .Items.Item(i).SubItems.Add(cameras.Rows(i)("db_title"))
+                .Items.Item(i).SubItems.Add(cameras.Rows(i)("camerainfo.remark"))
 
-                tmp = GetEvent_Live_Rec(nvrDS.Rows(i)("camerainfo.nvrcam"))
-                .Items.Item(i).SubItems.Add(tmp)
+                recStatus = GetEvent_Live_Rec(cameras.Rows(i)("camerainfo.nvrcam"))
+                .Items.Item(i).SubItems.Add(recStatus)
 
-                .Items.Item(i).SubItems.Add(nvrDS.Rows(i)("Cameraid"))
-                .Items.Item(i).SubItems.Add(nvrDS.Rows(i)("Account"))
-                .Items.Item(i).SubItems.Add(nvrDS.Rows(i)("Passwd"))
-                .Items.Item(i).SubItems.Add(nvrDS.Rows(i)("Camerainfo.Deviceid"))
-                .Items.Item(i).SubItems.Add(nvrDS.Rows(i)("dno"))
+                .Items.Item(i).SubItems.Add(cameras.Rows(i)("Cameraid"))
+                .Items.Item(i).SubItems.Add(cameras.Rows(i)("Account"))
+                .Items.Item(i).SubItems.Add(cameras.Rows(i)("Passwd"))
+                .Items.Item(i).SubItems.Add(cameras.Rows(i)("Camerainfo.Deviceid"))
+                .Items.Item(i).SubItems.Add(cameras.Rows(i)("dno"))
                 Dim rsType As String = GL("rec_type1", "No Record")
                 Dim recordType As String
                 ' A null rec_type is shown as No Record, and so is any value outside 0 to 5.
-                If IsDBNull(nvrDS.Rows(i)("rec_type")) Then
+                If IsDBNull(cameras.Rows(i)("rec_type")) Then
                     recordType = "0"
                 Else
-                    recordType = nvrDS.Rows(i)("rec_type")
+                    recordType = cameras.Rows(i)("rec_type")
                 End If
 
                 Select Case recordType
@@ -110,12 +110,12 @@ Partial Public Class frmDevice
 
                 ' The raw cam_format goes into hidden column 13 for the edit handler. The readable
                 ' name follows in the next column.
-                .Items.Item(i).SubItems.Add(nvrDS.Rows(i)("cam_format"))
+                .Items.Item(i).SubItems.Add(cameras.Rows(i)("cam_format"))
                 Dim streamTypeStr As String
-                Dim format2 = nvrDS.Rows(i)("cam_format")
+                Dim camFormat = cameras.Rows(i)("cam_format")
                 ' 0 is MPEG4, 1 is MJPEG and 2 is H.264. Any other value is displayed as MPEG4 but
                 ' kept as it is in column 13.
-                Select Case format2
+                Select Case camFormat
                     Case 0
                         streamTypeStr = "MPEG4"
                     Case 1

@@ -18,11 +18,11 @@ Partial Public Class frmDevice
         Dim db2 As New AccessDB(DBNewPath & "\EVENT.mdb", "YOUR_DB_PASSWORD")
         ' ch_id is an Integer, so it goes in unquoted. Only rows with el_type 1 are read.
         sql = "select el_rec from Event_Live where el_type=1 and el_ch_id=" & ch_id
-        Dim TableX As DataTable = db2.GetDataTable(sql)
-        If TableX.Rows.Count > 0 Then
+        Dim dt As DataTable = db2.GetDataTable(sql)
+        If dt.Rows.Count > 0 Then
             ' An el_rec of 0 shows "Recording"; 1 or any other value shows "No Record". Only the
             ' first matching row counts, and with no row the "No Record" default stands.
-            Select Case TableX.Rows(0).Item("el_rec")
+            Select Case dt.Rows(0).Item("el_rec")
                 Case 1
                     stype = GL("rec_message1", "No Record")
                 Case 0
@@ -295,15 +295,15 @@ Partial Public Class frmDevice
         Dim db As New AccessDB(DBNewPath & "\AHERA.mdb", "YOUR_DB_PASSWORD")
         Dim sql As String
         sql = "select * from DEVICEBRAND where db_status='2' order by db_title"
-        Dim ztable As DataTable = db.GetDataTable(sql)
+        Dim brands As DataTable = db.GetDataTable(sql)
 
         ' dev_BrandName(i) and dev_BrandNo(i) describe the same brand. Only brands with db_status
         ' '2' are loaded, sorted by title.
-        ReDim dev_BrandName(ztable.Rows.Count - 1)
-        ReDim dev_BrandNo(ztable.Rows.Count - 1)
-        For i = 0 To ztable.Rows.Count - 1
-            dev_BrandName(i) = ztable.Rows(i).Item("db_title")
-            dev_BrandNo(i) = ztable.Rows(i).Item("db_sqno")
+        ReDim dev_BrandName(brands.Rows.Count - 1)
+        ReDim dev_BrandNo(brands.Rows.Count - 1)
+        For i = 0 To brands.Rows.Count - 1
+            dev_BrandName(i) = brands.Rows(i).Item("db_title")
+            dev_BrandNo(i) = brands.Rows(i).Item("db_sqno")
         Next
 
         ' Item order fixes the index each resolution gets in cboResolution.
@@ -339,18 +339,18 @@ Partial Public Class frmDevice
         Dim z As Integer
         Dim xsql As String
         xsql = "select * from EVENT_WEEKLY order by ew_sqno"
-        Dim xtable As DataTable = xdb.GetDataTable(xsql)
+        Dim schedules As DataTable = xdb.GetDataTable(xsql)
         ' sch_sqno(z) belongs to item z in both cboSchedule and cboSchedule2. All three must stay
         ' in the same order, which is ew_sqno order. With no rows, ReDim to -1 gives an empty
         ' array.
-        ReDim sch_sqno(xtable.Rows.Count - 1)
+        ReDim sch_sqno(schedules.Rows.Count - 1)
         cboSchedule.Items.Clear()
         cboSchedule2.Items.Clear()
-        For z = 0 To xtable.Rows.Count - 1
+        For z = 0 To schedules.Rows.Count - 1
             ' Labels are numbered from 1, e.g. row 0 titled "Night" shows as "(1)Night".
-            cboSchedule.Items.Add("(" & z + 1 & ")" & xtable.Rows(z).Item("ew_title"))
-            cboSchedule2.Items.Add("(" & z + 1 & ")" & xtable.Rows(z).Item("ew_title"))
-            sch_sqno(z) = xtable.Rows(z).Item("ew_sqno")
+            cboSchedule.Items.Add("(" & z + 1 & ")" & schedules.Rows(z).Item("ew_title"))
+            cboSchedule2.Items.Add("(" & z + 1 & ")" & schedules.Rows(z).Item("ew_title"))
+            sch_sqno(z) = schedules.Rows(z).Item("ew_sqno")
         Next
 
         AxUltraCamX2.Width = 320
