@@ -1,5 +1,5 @@
 ''' <summary>
-''' The program's jobs through its own forms: first start, log in, the main window, Version and
+''' The program through its own forms: first start, log in, the main window, Version and
 ''' the schedule dialog.
 ''' </summary>
 Public Class ProgramTests
